@@ -102,16 +102,16 @@ Public Class Edit
         If Trim(si) = "" Then MsgBox("Please enter Airport / ICAO") : Exit Sub
         ' The leading comma anchors the match to the start of a comma-separated field.
         si = "," & si
-        hon() : pp = InStr(pz, allairp, si)
+        hon() : pp = InStr(CInt(pz), allairp, si)
         s = si
         If pp = 0 Then
             ' Second try capitalises the first letter, e.g. ",paris" becomes ",Paris".
             si = "," & Mid(UCase(si), 2, 1) & Mid(si, 3)
-            pp = InStr(pz, allairp, si)
+            pp = InStr(CInt(pz), allairp, si)
         End If
         If pp = 0 Then
             si = UCase(si)
-            pp = InStr(pz, allairp, si)
+            pp = InStr(CInt(pz), allairp, si)
             If pp > 0 Then
                 TextBox5.Text = UCase(TextBox5.Text)
             End If

@@ -38,11 +38,12 @@ errorHandler:
 
 
         s1 = Application.StartupPath & "\mm.dt"
-        ' Without a settings file only the two default menu ticks are set and every field keeps
-        ' its designer value.
+        ' Without a settings file the two default menu ticks are set with their range and height,
+        ' and every other field keeps its designer value.
         If chk_exists(s1, 0) = 0 Then
             ToolStripMenuItem5.Checked = True
             ToolStripMenuItem11.Checked = True
+            mri = 5 : hradsel = 11 : frang = Val(ToolStripMenuItem5.Text) : hrad = Val(ToolStripMenuItem11.Text)
             Exit Sub
         End If
         s2 = loadtext(s1)
@@ -103,6 +104,16 @@ errorHandler:
         ' moves on.
         i = MsgBox(Err.ToString)
         Resume Next
+    End Sub
+    ''' <summary>
+    ''' Writes mm.dt in the line layout loaddat reads; line 0 holds the version and line 2 is unused.
+    ''' </summary>
+    Public Sub savedat()
+        Dim s As String
+        s = curvers & vbCrLf & TextBox1.Text & vbCrLf & vbCrLf & Text3.Text & vbCrLf & Str(frang) & vbCrLf & mri & vbCrLf
+        s = s & hrad & vbCrLf & hradsel & vbCrLf & Text2.Text & vbCrLf & If(osm.Checked, 1, 0) & vbCrLf
+        s = s & If(RadioButton1.Checked, 1, 0) & vbCrLf & Me.Height & vbCrLf & If(Check6.Checked, 1, 0) & vbCrLf & pthcom & vbCrLf
+        savetext(Application.StartupPath & "\mm.dt", s)
     End Sub
 
     Public Function get_live(s1 As String) As String
@@ -193,6 +204,20 @@ errorHandler:
         On Error GoTo errorHandler
         If f = "" Then Exit Sub
         My.Computer.FileSystem.WriteAllText(f, s, True)
+        Application.DoEvents()
+        Exit Sub
+errorHandler:
+        Resume Next
+
+    End Sub
+    ''' <summary>
+    ''' Writes s as the whole file f, replacing what it held. Like append_, an empty path writes
+    ''' nothing and a write error is ignored.
+    ''' </summary>
+    Public Sub savetext(f, s)
+        On Error GoTo errorHandler
+        If f = "" Then Exit Sub
+        My.Computer.FileSystem.WriteAllText(f, s, False)
         Application.DoEvents()
         Exit Sub
 errorHandler:
@@ -666,8 +691,8 @@ errorHandler:
     End Sub
 
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
-
+    Private Sub Button1_Click_1(Optional sender As Object = Nothing, Optional e As EventArgs = Nothing) Handles Button1.Click
+        If lv2.Visible Then search_log() Else search_live()
 
     End Sub
 

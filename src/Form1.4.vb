@@ -143,6 +143,7 @@ vvv:    Next
             lat = ifc + lat * dely * fac
         End If
         selairp = ListBox1.SelectedIndex
+        If osm.Checked Then plot_planesOSM()
         busy = False
         Exit Sub
 hhh:
@@ -236,6 +237,7 @@ hhh:
                 '  logs contain the original file name
                 fna = Replace(fna, "log", "")
                 fna = Replace(fna, "\", "")
+                fna = Replace(fna, "/", "")
                 Dim yr As String = Mid(fna, 3, 2)
                 fna = Mid(fna, 5)
                 ' E.g. \log2020061512.txt becomes 20 06 15 : 1200.

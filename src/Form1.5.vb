@@ -446,7 +446,7 @@ ehand:
                     ' The new entry goes on the line right after the first line containing the
                     ' airline, keeping an airline's entries together. No existing line is removed.
                     If nnx > 0 Then
-                        nnx = InStr(nnx, rep, vbCrLf)
+                        nnx = InStr(CInt(nnx), rep, vbCrLf)
                     End If
                     If nnx > 0 Then
                         [rem] = rep.Substring(0, nnx - 1)

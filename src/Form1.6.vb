@@ -198,7 +198,7 @@ xx:
         Dim dir As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(d)
         Dim listOfSubDirectories() As System.IO.DirectoryInfo = dir.GetDirectories("*")
         For Each aDir As System.IO.DirectoryInfo In listOfSubDirectories
-            comfolders = comfolders + aDir.ToString + vbLf
+            comfolders = comfolders + aDir.Name + vbLf
         Next
         Dim fre As String = Application.StartupPath & "\system\iavs"
         ' Without aa, the saved iavs file is reused if it exists. comfolders is still rescanned
@@ -218,7 +218,7 @@ xx:
         Dim dir2 As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(d)
         Dim listOfSubDirectories2() As System.IO.DirectoryInfo = dir2.GetDirectories("*")
         For Each aDir As System.IO.DirectoryInfo In listOfSubDirectories2
-            iavfolders = iavfolders + aDir.ToString + vbLf
+            iavfolders = iavfolders + aDir.Name + vbLf
         Next
         fre = Application.StartupPath & "\system\iavs"
         ' The old list is deleted before being rebuilt in chunks of over 3000 characters, plus a
@@ -232,7 +232,7 @@ xx:
                 Dim dir3 As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(f)
                 Dim listOfSubDirectories3() As System.IO.DirectoryInfo = dir3.GetDirectories("*")
                 For Each aDir As System.IO.DirectoryInfo In listOfSubDirectories3
-                    f = aDir.ToString
+                    f = aDir.Name
                     If InStr(f, "TEXTURE") > 0 Then
                         ' A folder named "TEXTURE.XYZ" becomes " XYZ", which get_airline trims to
                         ' "XYZ". The match on "TEXTURE" is case-sensitive.

@@ -45,7 +45,7 @@ Module Module2
         On Error Resume Next
         Dim str As String
         Dim p As Long
-        p = InStrRev(ss, "\")
+        p = InStrRev(Replace(ss, "/", "\"), "\")
         str = ""
         If p > 0 Then
             str = Mid(ss, p + 1)
