@@ -258,7 +258,8 @@ kk:
         Dim j As Integer = MsgBox("Please locate log files.See website for details" + vbNewLine + vbNewLine +
             "Find Log folder?", MsgBoxStyle.YesNo)
         If j = vbYes Then
-            f_refresh()
+            ' Main Settings asks for the folder and then refreshes the log list.
+            LogToolStripMenuItem.PerformClick()
         End If
     End Sub
 

@@ -464,6 +464,7 @@ ehand:
                 If InStr(rep, lineData(2) + "," + lineData(3) + "," + lineData(4) + "," + lineData(5)) = 0 And a = 2 Then
                     tmps = lineData(2) + "," + lineData(3) + "," + lineData(4) + "," + lineData(5)
                     rep = rep + tmps + vbCrLf
+                    wr = True
                 End If
 
             End If
@@ -483,8 +484,7 @@ ehand:
         End If
 
 
-        ' Only a new entry in the no-match or matched branch sets wr. Otherwise the file is left
-        ' untouched.
+        ' Only a new entry sets wr. Otherwise the file is left untouched.
         If wr = True Then
             savetext(tmps, rep)
 
