@@ -150,8 +150,9 @@ Partial Public Class Form1
     ''' </summary>
     Sub set_mode()
         Dim lg As Boolean = RadioButton1.Checked
-        Panel1.Bounds = lv1.Bounds
+        Panel1.SetBounds(lv1.Left, lv1.Top, List10.Left - lv1.Left - 4, lv1.Height)
         lv2.Bounds = Panel1.ClientRectangle
+        List3.Height = List10.Height
         ListBox2.Visible = False : list5.Visible = False : List6.Visible = False : TextBox1.Visible = False : WebBrowser1.Visible = False
         Panel1.Visible = lg : List4.Visible = lg : Label5.Visible = lg : Label6.Visible = lg
         List10.Visible = lg And List10.Items.Count > 0
