@@ -29,7 +29,7 @@ Public Module Driver
         Dim bin As String = Temp()
         openedLog = IO.Path.Combine(bin, "openedLog")
         For Each name As String In {"NOTEPAD.EXE", "explorer"}
-            IO.File.WriteAllText(IO.Path.Combine(bin, name), "#!/bin/sh" & vbLf & "echo ""$(basename ""$0"") $*"" >> """ & openedLog & """" & vbLf)
+            IO.File.WriteAllText(IO.Path.Combine(bin, name), "#!/bin/sh" & vbLf & "printf '%s\n' ""$(basename ""$0"") $*"" >> """ & openedLog & """" & vbLf)
             Process.Start("chmod", "+x """ & IO.Path.Combine(bin, name) & """").WaitForExit()
         Next
         Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
