@@ -18,7 +18,8 @@ Module FeedServer
         Console.WriteLine("Feed on http://127.0.0.1:" & port & "/ with " & aircraft.Count & " aircraft")
         Do
             Dim c As HttpListenerContext = listener.GetContext()
-            Dim b As String() = Split(c.Request.QueryString("bounds") & "", ",")
+            ' get_live ends the bounds with a comma.
+            Dim b As String() = Split((c.Request.QueryString("bounds") & "").TrimEnd(","c), ",")
             If c.Request.Url.AbsolutePath <> "/zones/fcgi/feed.js" OrElse b.Length <> 4 Then
                 c.Response.StatusCode = 404
             Else

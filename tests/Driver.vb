@@ -158,6 +158,33 @@ Public Module Driver
         Press(Main.List4, 0)
     End Sub
 
+    Private feedServer As Process
+
+    ''' <summary>Starts the stand-in feed server on the aircraft of tests/data and points the program at it.</summary>
+    Public Sub Feed()
+        If feedServer IsNot Nothing Then Return
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        feedServer = Process.Start("mono", """" & IO.Path.Combine(Folder, "stubs.exe") & """ feed """ & IO.Path.Combine(Data(), "aircraft.txt") & """ " & port)
+        Environment.SetEnvironmentVariable("MODELCHECKER_FEED", "http://127.0.0.1:" & port)
+        Dim until As Date = Now.AddSeconds(20)
+        Do
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                End Using
+                Return
+            Catch ex As Net.Sockets.SocketException When Now < until
+                Thread.Sleep(200)
+            End Try
+        Loop
+    End Sub
+
+    Public Sub StopFeed()
+        If feedServer IsNot Nothing Then feedServer.Kill()
+    End Sub
+
     Public Function Read(ParamArray path() As String) As String
         Return IO.File.ReadAllText(IO.Path.Combine({Folder}.Concat(path).ToArray()))
     End Function
@@ -170,6 +197,7 @@ End Module
 Public Class Shutdown
     Implements IDisposable
     Public Sub Dispose() Implements IDisposable.Dispose
+        StopFeed()
         Run(Sub() Main.Close(), "No")
     End Sub
 End Class
