@@ -233,11 +233,11 @@ eh1:
                 pthcom = pthcom & "\"
             End If
             ' Only the text before the first slash is used, as a folder under
-            ' ivao_x-csl\Simobjects\Airplanes.
+            ' ivao_x-csl\SimObjects\Airplanes.
             ids = InStr(t, "/")
             If ids > 0 Then
                 t = t.Substring(0, CInt(ids - 1))
-                t = "ivao_x-csl\Simobjects\Airplanes\" & t
+                t = "ivao_x-csl\SimObjects\Airplanes\" & t
             End If
             t = Trim(t)
             path = pthcom & t

@@ -76,7 +76,15 @@ Public Module Driver
 
     ''' <summary>Starts the answer to dialog d; returns the text the dialog shows.</summary>
     Private Function Answer(d As Form, a As Object) As String
+        ' The answer waits until the dialog has loaded and shown (Mono's flag shown_raised): Load may
+        ' let messages run before it is done.
+        Dim raised = GetType(Form).GetField("shown_raised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim until As Date = Now.AddSeconds(10)
+        Do Until CBool(d.Invoke(Function() raised.GetValue(d))) OrElse Now > until
+            Thread.Sleep(50)
+        Loop
         Dim shown As String = d.Invoke(Function() Text(d))
+        If Not dialogs.Contains(d) Then dialogs.Add(d)
         d.BeginInvoke(Sub()
                           If TypeOf a Is Action(Of Form) Then
                               CType(a, Action(Of Form))(d)
@@ -158,6 +166,16 @@ Public Module Driver
         Press(Main.List4, 0)
     End Sub
 
+    Private ReadOnly dialogs As New List(Of Form)
+
+    ''' <summary>
+    ''' Disposes the dialogs that were answered, before the program's window closes: left to the
+    ''' finalizer, a dialog would lay out its closed owner.
+    ''' </summary>
+    Public Sub DisposeDialogs()
+        Run(Sub() dialogs.ForEach(Sub(d) d.Dispose()))
+    End Sub
+
     Private feedServer As Process
 
     ''' <summary>Starts the stand-in feed server on the aircraft of tests/data and points the program at it.</summary>
@@ -198,6 +216,7 @@ Public Class Shutdown
     Implements IDisposable
     Public Sub Dispose() Implements IDisposable.Dispose
         StopFeed()
+        DisposeDialogs()
         Run(Sub() Main.Close(), "No")
     End Sub
 End Class
