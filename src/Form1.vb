@@ -109,7 +109,7 @@ Partial Public Class Form1
         set_json()
         airlines = loadtext(Application.StartupPath & "\system\airlines")
         iata = loadtext(Application.StartupPath & "\system\iata")
-        curvers = Application.ProductVersion
+        curvers = My.Application.Info.Version.ToString()
         gdec = (Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = ",")
         load7()
         f_refresh()
@@ -218,12 +218,10 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click, Button5.Click
         ed = (sender Is Button5)
-        If ed Then
-            If ListBox1.SelectedIndex = -1 Then Exit Sub
-            Edit.TextBox5.Text = ListBox1.Items(ListBox1.SelectedIndex)
-        Else
-            Edit.TextBox5.Text = "" : Edit.TextBox60.Text = "" : Edit.TextBox61.Text = ""
-        End If
+        If ed And ListBox1.SelectedIndex = -1 Then Exit Sub
+        Edit.TextBox5.Text = If(ed, ListBox1.Items(ListBox1.SelectedIndex), "")
+        Edit.TextBox60.Text = ""
+        Edit.TextBox61.Text = ""
         Edit.ShowDialog()
         If kedit Then save7() : kedit = False
     End Sub
