@@ -39,7 +39,7 @@ Module Module2
     End Function
     ''' <summary>
     ''' With aa = 1, "C:\a\b.txt" gives "b.txt"; otherwise it gives "C:\a\". With no backslash, aa =
-    ''' 1 gives "" and other values return ss unchanged.
+    ''' 1 gives "" and other values return ss unchanged. A slash counts as a backslash.
     ''' </summary>
     Public Function ftrim(ByVal ss As String, ByVal aa As Integer) As String
         On Error Resume Next
