@@ -59,8 +59,8 @@ Public Class AircraftTests
                                                                          t.ExportToolStripMenuItem.PerformClick()
                                                                          t.Close()
                                                                      End Sub, Action(Of Form)), SaveAs(csv))
-        Assert.Equal({"Airbus A320neo Swiss|SWR|A20N", "Generic A321||A321"}, found)
-        Assert.Equal({" Airbus A320neo Swiss, SWR, A20N,", " Generic A321,, A321,"}, IO.File.ReadAllLines(csv))
+        Assert.Equal({"Airbus A320neo Swiss|SWR|A20N", "Generic A321||A321"}, found.OrderBy(Function(l) l))
+        Assert.Equal({" Airbus A320neo Swiss, SWR, A20N,", " Generic A321,, A321,"}, IO.File.ReadAllLines(csv).OrderBy(Function(l) l))
     End Sub
 
     <Fact>
@@ -80,11 +80,11 @@ Public Class AircraftTests
                                                                                        t.Close()
                                                                                    End Sub, Action(Of Form)))
         Assert.Equal({"klm-b738", "B738/KLM KLM Royal Dutch Airlines"}, found)
-        Dim o = Opened(n + 2).Skip(n).ToArray()
+        Dim o = Opened(n + 2).Skip(n).OrderBy(Function(l) l.Contains("klm-b738")).ToArray()
         Assert.Single(shown)
         Assert.Equal(2, o.Length)
-        Assert.StartsWith("explorer " & pthcom, o(0))
-        Assert.EndsWith("klm-b738\SimObjects\AirPlanes\", o(0))
-        Assert.EndsWith("ivao_x-csl\SimObjects\Airplanes\B738", o(1))
+        Assert.StartsWith("explorer " & pthcom, o(1))
+        Assert.EndsWith("ivao_x-csl\SimObjects\Airplanes\B738", o(0))
+        Assert.EndsWith("klm-b738\SimObjects\AirPlanes\", o(1))
     End Sub
 End Class

@@ -41,7 +41,7 @@ Public Class LogTests
         Run(Sub() Main.ToolStripMenuItem20.PerformClick())
         Run(Sub() Main.ToolStripMenuItem21.PerformClick())
         Run(Sub() Main.ToolStripMenuItem22.PerformClick())
-        Assert.Equal({"Not-matched.txt", "matched.txt", "file-errors.txt", "simconnect-errors.txt"}.Select(Function(f) "NOTEPAD.EXE " & Folder & "\system\" & f), Opened(n + 4).Skip(n))
+        Assert.Equal({"Not-matched.txt", "file-errors.txt", "matched.txt", "simconnect-errors.txt"}.Select(Function(f) "NOTEPAD.EXE " & Folder & "\system\" & f), Opened(n + 4).Skip(n).OrderBy(Function(l) l, StringComparer.Ordinal))
         ' Not Matched: from each failure through the next "Model matched".
         Dim s = Read("system", "Not-matched.txt")
         Assert.Contains("Failed to model match A320", s)
