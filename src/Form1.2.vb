@@ -211,18 +211,13 @@ errorHandler:
 
     End Sub
     ''' <summary>
-    ''' Writes s as the whole file f, replacing what it held. Like append_, an empty path writes
-    ''' nothing and a write error is ignored.
+    ''' Writes s as the whole file f: the old file is removed and append_ writes it anew, so an
+    ''' empty path writes nothing and a write error is ignored.
     ''' </summary>
     Public Sub savetext(f, s)
-        On Error GoTo errorHandler
-        If f = "" Then Exit Sub
-        My.Computer.FileSystem.WriteAllText(f, s, False)
-        Application.DoEvents()
-        Exit Sub
-errorHandler:
-        Resume Next
-
+        On Error Resume Next
+        If f <> "" Then IO.File.Delete(f)
+        append_(f, s)
     End Sub
     Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click, ToolStripMenuItem5.Click, ToolStripMenuItem6.Click, ToolStripMenuItem7.Click, ToolStripMenuItem8.Click
 
