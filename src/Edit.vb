@@ -95,11 +95,10 @@ Public Class Edit
             hof()
             allairp = tdi
         End If
-        MsgBox(allairp)
         pz = 1
 1:
         si = TextBox5.Text
-        If Trim(si) = "" Then MsgBox("Please enter Airport / ICAO") : Exit Sub
+        If Trim(si) = "" Then hof() : MsgBox("Please enter Airport / ICAO") : Exit Sub
         ' The leading comma anchors the match to the start of a comma-separated field.
         si = "," & si
         hon() : pp = InStr(CInt(pz), allairp, si)
@@ -117,6 +116,7 @@ Public Class Edit
             End If
         End If
         If pp = 0 Then
+            hof()
             pp = MsgBox("'" & TextBox5.Text & "' not found. Use ICAO instead.", vbInformation)
             Exit Sub
         End If

@@ -65,7 +65,7 @@ Partial Public Class Form1
         MsgBox("Folders Found:" & ln2 & vbCrLf & vbCrLf & "Titles found:" & ln3, MsgBoxStyle.Information)
     End Sub
     Private Sub lv1_MouseUp(sender As Object, e As MouseEventArgs) Handles lv1.MouseUp
-        If e.Button = Windows.Forms.MouseButtons.Right Then
+        If e.Button = Windows.Forms.MouseButtons.Right AndAlso lv1.FocusedItem IsNot Nothing Then
             With lv1
                 Dim ind As Integer = .FocusedItem.Index
                 lv1.FullRowSelect = True
@@ -81,10 +81,10 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub lv2_MouseUp(sender As Object, e As MouseEventArgs) Handles lv2.MouseUp
-        If e.Button = Windows.Forms.MouseButtons.Right Then
+        If e.Button = Windows.Forms.MouseButtons.Right AndAlso lv2.FocusedItem IsNot Nothing Then
             With lv2
                 Dim ind As Integer = .FocusedItem.Index
-                lv1.FullRowSelect = True
+                lv2.FullRowSelect = True
                 Dim v As Byte, s As String = .Items(ind).Text & " "
                 For j = 1 To 6
                     s = s & .Items(ind).SubItems(j).Text & " "
@@ -184,7 +184,7 @@ Partial Public Class Form1
         x = j - a : j = aa(2) : i = aa(3)
         a = Math.Abs(j - i) / 2
         y = j - a
-        If gdec = True Then y = Replace(y, ", ", ".") : x = Replace(x, ", ", ".")
+        If gdec = True Then y = Replace(y, ",", ".") : x = Replace(x, ",", ".")
         ' The centre is computed only when a new page is made. Later calls reuse the stored
         ' centre, so refreshes keep the same map position.
         If nwhtml = True Then
@@ -299,8 +299,8 @@ l2:     Resume Next
             End If
             c = Replace(c, vbCr, "")
             api = c
-            If InStr(prev_api, c) = 0 And Len(c) > 2 Then
-                If c <> "---" Then ListBox3.Items.Add(c) : prev_api = prev_api & c
+            If InStr(prev_api, "#" & c & "#") = 0 And Len(c) > 2 Then
+                If c <> "---" Then ListBox3.Items.Add(c) : prev_api = prev_api & "#" & c & "#"
             End If
             If w2(9) <> "" Then
                 If w2(5) <= hrad Then

@@ -59,10 +59,10 @@ Partial Public Class Form1
             f = Split(ListBox2.Items(ListBox1.SelectedIndex), "/") 'currently selected airport
             ' Box of 0.1 degree each way around the airport, e.g. 51.47/-0.45 gives lat 51.37 to
             ' 51.57 and lon -0.55 to -0.35.
-            latmax = Val(f(0)) + 0.1
-            latmin = Val(f(0)) - 0.1
-            lonmax = Val(f(1)) + 0.1
-            lonmin = Val(f(1)) - 0.1
+            latmax = CSng(f(0)) + 0.1
+            latmin = CSng(f(0)) - 0.1
+            lonmax = CSng(f(1)) + 0.1
+            lonmin = CSng(f(1)) - 0.1
             ' Format is latmax#latmin#lonmax#lonmin.
             minmax = latmax & "#" & latmin & "#" & lonmax & "#" & lonmin
             f = Split(ListBox2.Items(ListBox1.SelectedIndex), "/") 'currently selected airport
@@ -119,8 +119,10 @@ Partial Public Class Form1
             If f(4) > 0 Or f(5) > 30 Then click_on = False ' got climbing or other infn
             ' The f(3) check is needed because InStr finds an empty search string at position 1.
             If InStr(callsgn, f(3)) > 0 And f(3) <> "" Then
-                ' Changing the selection here changes which airport the code after the loop reads.
-                ListBox1.SelectedIndex = jcnt - 1
+                ' The tracked flight's row in the traffic list is selected.
+                For Each r As ListViewItem In lv1.Items
+                    If r.SubItems(4).Text = f(3) Then r.Selected = True
+                Next
             End If
 vvv:    Next
         ' do selected airport(s)
@@ -223,12 +225,12 @@ hhh:
             ' GetFiles returns full paths; removing the folder leaves a leading backslash.
             fna = Replace(fna, TextBox1.Text, "")
             dat = fna
-            ' Names over 16 characters get " : " after the 12th character; shorter ones revert to
-            ' the full path.
+            ' Names over 16 characters get " : " after the 12th character; shorter ones stay as
+            ' they are.
             If Len(fna) > 16 Then
                 fna = fna.Substring(0, 12) & " : " & Mid(fna, 13)
             Else
-                fna = fn
+                fna = dat
             End If
             ' chk also log202006 type files
             If InStr(LCase(fna), "log20") > 0 Then

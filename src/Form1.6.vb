@@ -154,6 +154,7 @@ xx:
         Dim objPen2 As System.Drawing.Pen
         objPen2 = New System.Drawing.Pen(System.Drawing.Color.Gray)
         objGraphics2.DrawRectangle(p2, rx, ry, rw, rh)
+        objGraphics2.Dispose() : p2.Dispose() : objPen2.Dispose()
     End Sub
 
     Sub sort_airports()
@@ -206,6 +207,7 @@ xx:
         If Not aa Then
             If chk_exists(fre, 0) Then
                 iavfolders = loadtext(fre)
+                hof()
                 Return
             End If
         End If

@@ -55,7 +55,7 @@ Module Module2
             Exit Function
         Else
             Dim s2 As String = ss
-            s2 = Replace(s2, str, "")
+            s2 = Left(s2, Len(s2) - Len(str))
             ftrim = s2
         End If
     End Function

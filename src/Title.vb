@@ -226,6 +226,7 @@ eh1:
             item = MsgBox(t & vbCrLf & vbCrLf & "Copy to memory?", MsgBoxStyle.YesNo)
             ' 6 is the Yes answer.
             If item = 6 Then My.Computer.Clipboard.SetText(t)
+            Exit Sub
         Else
 
             ' Ensures a trailing backslash before the folder name is appended.

@@ -47,19 +47,28 @@ Public Class AircraftTests
     End Sub
 
     <Fact>
-    Public Sub SearchTitlesFindsTitlesAndExportsThem()
+    Public Sub SearchTitlesFindsTitlesCopiesAClickedOneAndExportsThem()
         Compile()
         Dim found As String() = Nothing
         Dim csv = IO.Path.Combine(Temp(), "titles.csv")
-        Run(Sub() Main.SearchToolStripMenuItem.PerformClick(), CType(Sub(d As Form)
+        Dim copied As String = Nothing
+        Dim shown = Run(Sub() Main.SearchToolStripMenuItem.PerformClick(), CType(Sub(d As Form)
                                                                          Dim t = CType(d, title)
                                                                          t.TextBox1.Text = "A32"
                                                                          t.Button3.PerformClick()
                                                                          found = Rows(t)
+                                                                         t.ListView1.FocusedItem = t.ListView1.Items(0)
+                                                                         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t.ListView1, {EventArgs.Empty})
+                                                                         copied = Clipboard.GetText()
                                                                          t.ExportToolStripMenuItem.PerformClick()
                                                                          t.Close()
-                                                                     End Sub, Action(Of Form)), SaveAs(csv))
+                                                                     End Sub, Action(Of Form)), "Yes", SaveAs(csv))
         Assert.Equal({"Airbus A320neo Swiss|SWR|A20N", "Generic A321||A321"}, found.OrderBy(Function(l) l))
+        ' A click on a title asks to copy it, and looks for no folder.
+        Assert.Equal(3, shown.Count)
+        Assert.Contains("Copy to memory?", shown(1))
+        Assert.StartsWith(found(0).Split("|"c)(0), copied.Trim())
+        Assert.Contains(copied.Trim(), shown(1))
         Assert.Equal({" Airbus A320neo Swiss, SWR, A20N,", " Generic A321,, A321,"}, IO.File.ReadAllLines(csv).OrderBy(Function(l) l))
     End Sub
 
@@ -68,8 +77,10 @@ Public Class AircraftTests
         Compile()
         Dim found As String() = Nothing
         Dim n = Opened(0).Length
+        Dim cursor As Cursor = Nothing
         Dim shown = Run(Sub() Main.SearchCommunityFolderToolStripMenuItem.PerformClick(), CType(Sub(d As Form)
                                                                                        Dim t = CType(d, title)
+                                                                                       cursor = Main.Cursor
                                                                                        t.TextBox1.Text = "klm"
                                                                                        t.Button3.PerformClick()
                                                                                        found = Rows(t)
@@ -80,6 +91,7 @@ Public Class AircraftTests
                                                                                        t.Close()
                                                                                    End Sub, Action(Of Form)))
         Assert.Equal({"klm-b738", "B738/KLM KLM Royal Dutch Airlines"}, found)
+        Assert.Equal(Cursors.Default, cursor)
         Dim o = Opened(n + 2).Skip(n).OrderBy(Function(l) l.Contains("klm-b738")).ToArray()
         Assert.Single(shown)
         Assert.Equal(2, o.Length)

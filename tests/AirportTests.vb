@@ -55,11 +55,19 @@ Public Class AirportTests
     End Sub
 
     <Fact>
-    Public Sub AddRefusesEmptyCoordinatesAndANameAlreadyListed()
+    Public Sub AddRefusesEmptyCoordinatesAndANameAlreadyListedAndTheSearchSaysWhatItCannotFind()
         Dim saved = Read("system", "airplst")
         Reload()
         Assert.EndsWith("Coordinates?", Run(Sub() Main.Button4.PerformClick(), Fill("Geneva", "", "6.1"), "OK")(1).Trim())
         Assert.EndsWith("Already contains:Zurich", Run(Sub() Main.Button4.PerformClick(), Fill("Zurich", "47.1", "8.5"), "OK")(1).Trim())
+        Dim shown = Run(Sub() Main.Button4.PerformClick(), CType(Sub(d As Form)
+                                                                     Dim e = CType(d, Edit)
+                                                                     e.TextBox5.Text = "Geneva"
+                                                                     e.Command11.PerformClick()
+                                                                     e.Close()
+                                                                 End Sub, Action(Of Form)))
+        Assert.Equal(2, shown.Count)
+        Assert.EndsWith("'Geneva' not found. Use ICAO instead.", shown(1).Trim())
         Assert.Equal({"London Heathrow", "Zurich", "Amsterdam Schiphol"}, Names())
         Assert.Equal(saved, Read("system", "airplst"))
     End Sub

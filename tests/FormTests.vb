@@ -8,7 +8,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub RightClickOnARowCopiesItAfterAsking()
+    Public Sub RightClickOnARowCopiesItAfterAskingAndElsewhereDoesNothing()
         LoadLog(Data())
         Dim copied As String = Nothing
         Dim shown = Run(Sub()
@@ -19,5 +19,10 @@ Public Class FormTests
         Assert.Contains("Copy to memory?", shown.Single())
         Assert.StartsWith("17:21:11 ", copied)
         Assert.Contains(" A20N Swiss ", copied)
+        ' On an empty list, a right click asks nothing.
+        Assert.Empty(Run(Sub()
+                             Main.lv1.Items.Clear()
+                             GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.lv1, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+                         End Sub))
     End Sub
 End Class

@@ -63,6 +63,45 @@ Public Class LiveTests
     End Sub
 
     <Fact>
+    Public Sub ShowMapUnderACommaDecimalCultureCentresTheMapOnTheAirport()
+        Setup(Main.ToolStripMenuItem5, Main.ToolStripMenuItem11)
+        ' The program's thread runs each call under the culture of the test's thread.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Run(Sub()
+                gdec = True
+                Main.osm.Checked = True
+            End Sub)
+        Try
+            Press(Main.ListBox1, 0)
+            Dim js = Read("system", "apmm.js")
+            Assert.Matches("setView\(\{lon:-0\.45\d*, lat:51\.4[67]\d*\}", js)
+            Assert.Contains("L.marker([51.4800,-0.4200]", js)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            Run(Sub()
+                    gdec = False
+                    Main.osm.Checked = False
+                    Main.load7()
+                End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFlightThatHadADefaultModelInTheLogIsSelectedAndTheAirportStays()
+        LoadLog(Data())
+        Setup(Main.ToolStripMenuItem5, Main.ToolStripMenuItem11)
+        Run(Sub() Main.ListBox1.SelectedIndex = 0)
+        Dim feed = "{""version"":4,""aircraft"":[" &
+            "[""x1"",""1"",51.47,-0.45,90,500,120,""1"",""R"",""A320"",""G-AAAA"",0,""LHR"",""CDG"",""BA1"",0,0,""BAW1""]," &
+            "[""x2"",""2"",51.47,-0.45,90,900,120,""1"",""R"",""A319"",""G-BBBB"",0,""LHR"",""AMS"",""BA2"",0,0,""BAW2""]," &
+            "[""x3"",""3"",51.47,-0.45,90,700,120,""1"",""R"",""A320"",""G-EUUA"",0,""LHR"",""CDG"",""BAW304"",0,0,""BAW304""]]}"
+        Run(Sub() Main.strp(feed))
+        Assert.Equal(0, Main.ListBox1.SelectedIndex)
+        Assert.Equal({"BAW304"}, Main.lv1.SelectedItems.Cast(Of ListViewItem).Select(Function(r) r.SubItems(4).Text))
+    End Sub
+
+    <Fact>
     Public Sub ExportAirportDataWritesTheTrafficAsCsv()
         Setup(Main.ToolStripMenuItem5, Main.ToolStripMenuItem11)
         Press(Main.ListBox1, 0)

@@ -8,8 +8,9 @@ Public Class LogTests
     <Fact>
     Public Sub MainSettingsListsTheLogsAndReadsConfigJsonFromTheParentFolder()
         Dim d = Data()
+        IO.File.Copy(IO.Path.Combine(d, "LiveTraffic", "logs", "log2026120117.txt"), IO.Path.Combine(d, "LiveTraffic", "logs", "log20261202.txt"))
         Run(Sub() Main.LogToolStripMenuItem.PerformClick(), IO.Path.Combine(d, "LiveTraffic", "logs") & "=>OK", IO.Path.Combine(d, "Community") & "=>OK")
-        Assert.Equal({"26 12 01 : 1700"}, Main.List4.Items.Cast(Of String))
+        Assert.Equal({"26 12 01 : 1700", "26 12 0200"}, Main.List4.Items.Cast(Of String).OrderBy(Function(l) l))
         Assert.Equal(IO.Path.Combine(d, "Community"), pthcom)
         Assert.Contains("""B738"":""Boeing 737"",", json)
         Dim n = Opened(0).Length
