@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class Edit
     Private Sub Edit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         On Error Resume Next

@@ -1,8 +1,3 @@
-Imports System.ComponentModel
-Imports System.IO
-Imports System.Threading
-Imports Microsoft.VisualBasic.ApplicationServices
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,3 @@
-Imports Microsoft.VisualBasic.Logging
-
 ''' <summary>
 ''' Title is cleared here; the designer value is only a placeholder. The version label uses curvers
 ''' and the current system year.

@@ -1,14 +1,3 @@
-Imports System.Security.Policy
-Imports Microsoft.VisualBasic.ApplicationServices
-Imports System.Runtime.InteropServices
-Imports System.Security.AccessControl
-Imports System.Net.Security
-Imports Microsoft.VisualBasic.FileIO
-Imports Microsoft.VisualBasic.Logging
-Imports System.Drawing.Text
-Imports System.Security.Cryptography
-
-
 ''' <summary>
 ''' Public fields here are shared by every form. Infor reads curvers for its version label.
 ''' </summary>

@@ -1,13 +1,4 @@
 Imports System.IO
-Imports System.Security.Policy
-Imports Microsoft.VisualBasic.ApplicationServices
-Imports System.Security.AccessControl
-Imports System.Net.Security
-Imports Microsoft.VisualBasic.FileIO
-Imports Microsoft.VisualBasic.Logging
-Imports System.Drawing.Text
-Imports System.Security.Cryptography
-
 
 Module Module2
 
