@@ -176,7 +176,7 @@ ErrorHandler:
         Me.Close()
     End Sub
     Private Sub TextBox5_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox5.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = vbCr Then
             srch_()
         End If
     End Sub

@@ -125,7 +125,7 @@ Partial Public Class Form1
 
 
                     ' Splitting on CR alone leaves the LF at the start of each later line.
-                    lina = Split(atm(a), Chr(13))
+                    lina = Split(atm(a), vbCr)
 
                     For d = 0 To UBound(lina)
 

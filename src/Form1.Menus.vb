@@ -37,7 +37,7 @@ errorHandler:
         s1 = Application.StartupPath & "\mm.dt"
         ' Without a settings file the two default menu ticks are set with their range and height,
         ' and every other field keeps its designer value.
-        If chk_exists(s1, 0) = 0 Then
+        If chk_exists(s1, 0) = False Then
             ToolStripMenuItem5.Checked = True
             ToolStripMenuItem11.Checked = True
             mri = 5 : hradsel = 11 : frang = Val(ToolStripMenuItem5.Text) : hrad = Val(ToolStripMenuItem11.Text)
@@ -80,7 +80,7 @@ errorHandler:
         Text2.Text = s1
         osm.Checked = Val(oline(9) = 1)
         RadioButton1.Checked = Val(oline(10) = 1)
-        If RadioButton1.Checked = 0 Then RadioButton2.Checked = True
+        If RadioButton1.Checked = False Then RadioButton2.Checked = True
 
         Dim ht As Long
         ht = Val(oline(11))
@@ -91,7 +91,7 @@ errorHandler:
 
         pthcom = oline(13)
         s1 = Application.StartupPath & "\system\models"
-        If chk_exists(s1, 0) = -1 Then
+        If chk_exists(s1, 0) = True Then
             stypes = loadtext(s1)
         End If
 
@@ -293,8 +293,8 @@ errorHandler:
             sta = InStr(s1, "-")
             If sta > 0 Then s1 = s1.Substring(0, sta - 1)
             s1 = Trim(s1)
-            ' Boolean True equals -1, so aa = True gives "(Name1-Name2)".
-            If aa = -1 Then
+            ' aa = True gives "(Name1-Name2)".
+            If aa = True Then
                 get_iata = "(" & get_iata & "-" & s1 & ")"
             Else
                 get_iata = get_iata & "-" & s1
@@ -356,7 +356,7 @@ errorHandler:
         If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         ' An existing file is overwritten. The rows in dat must follow these nine columns.
         s2 = "Altitude,Speed,Model,Reg,Flight,From,To,Route,Airline" & vbCrLf & dat
-        My.Computer.FileSystem.WriteAllText(SaveFileDialog1.FileName, s2, 0)
+        My.Computer.FileSystem.WriteAllText(SaveFileDialog1.FileName, s2, False)
     End Sub
 
     Private Sub FileToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles FileToolStripMenuItem2.Click
@@ -374,9 +374,9 @@ errorHandler:
 
         rs = ftrim(pthlog, 0)
 
-        ' Flag 16 is used where a folder is expected and 0 where a file is expected. A result of 0
+        ' vbDirectory is passed where a folder is expected and 0 where a file is expected. False
         ' means the path was not found.
-        If rs = "" Or chk_exists(rs, 16) = 0 Then
+        If rs = "" Or chk_exists(rs, vbDirectory) = False Then
             iii = MsgBox("Please Locate Log Folder in Settings")
             Exit Sub
         End If
@@ -388,14 +388,14 @@ errorHandler:
 
 
         rs = pthjson
-        If chk_exists(rs, 0) = 0 Then
+        If chk_exists(rs, 0) = False Then
             iii = MsgBox("Can't locate config.json")
             Exit Sub
         End If
         json = loadtext(rs)
         ' Shell returns at once and Notepad runs on its own, so json holds the text as it was
         ' before any edit.
-        iii = Shell("NOTEPAD.EXE" & " " & Chr(34) & rs & Chr(34), 1)
+        iii = Shell("NOTEPAD.EXE" & " " & sp & rs & sp, AppWinStyle.NormalFocus)
 exitHandler:
         Exit Sub
 errorHandler:
@@ -430,7 +430,7 @@ errorHandler:
         If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         ' Same naming as the airport export, but with a seven-column header.
         info = "Time,Ref,Model,Airline,Name of Model,Plane Spawned,Call Sign" & vbCrLf & dat
-        My.Computer.FileSystem.WriteAllText(SaveFileDialog1.FileName, info, 0)
+        My.Computer.FileSystem.WriteAllText(SaveFileDialog1.FileName, info, False)
     End Sub
     ''' <summary>
     ''' datt is read by position, so it must stay in step with lv2's rows. aa = 1 collects the
@@ -472,7 +472,7 @@ errorHandler:
 
         Application.DoEvents()
         Application.DoEvents()
-        k = Shell("NOTEPAD.EXE" & " " & Chr(34) & s2 & Chr(34), 1)
+        k = Shell("NOTEPAD.EXE" & " " & sp & s2 & sp, AppWinStyle.NormalFocus)
 
 
     End Sub
@@ -505,7 +505,7 @@ errorHandler:
         ' The titles file is read only when titles is still empty, and it must exist before it can
         ' be opened.
         If titles = "" Then
-            If chk_exists(pt, 0) = -1 Then titles = loadtext(pt)
+            If chk_exists(pt, 0) = True Then titles = loadtext(pt)
             If titles = "" Then
                 iii = MsgBox("Please compile list. Go Aircraft,Compile List")
                 Exit Sub
@@ -513,7 +513,7 @@ errorHandler:
         End If
 
 
-        iii = Shell("NOTEPAD.EXE" & " " & Chr(34) & pt & Chr(34), 1)
+        iii = Shell("NOTEPAD.EXE" & " " & sp & pt & sp, AppWinStyle.NormalFocus)
         hof()
         Exit Sub
 errorHandler:
@@ -556,7 +556,7 @@ errorHandler:
 
 
         pt = Application.StartupPath + "\system\airplst"
-        iii = Shell("NOTEPAD.EXE" & " " & Chr(34) & pt & Chr(34), 1)
+        iii = Shell("NOTEPAD.EXE" & " " & sp & pt & sp, AppWinStyle.NormalFocus)
 
 
     End Sub
@@ -611,8 +611,7 @@ errorHandler:
         sa = Split(value, ",")
 
         Button1_Click_1()
-        ' Visible is compared with -1, which is Boolean True.
-        If lv2.Visible = -1 Then
+        If lv2.Visible = True Then
             ltv = lv2
         Else
             ltv = lv1
@@ -621,7 +620,7 @@ errorHandler:
         j = -1
         For Each lvi As ListViewItem In ltv.Items
             lvi.Selected = False
-            If lv2.Visible = -1 Then
+            If lv2.Visible = True Then
                 s1 = lvi.SubItems.Item(2).Text
                 s1 = Trim(s1)
                 value = lvi.SubItems.Item(3).Text
@@ -668,7 +667,7 @@ errorHandler:
     End Sub
 
     Private Sub RadioButton2_MouseUp(sender As Object, e As MouseEventArgs) Handles RadioButton2.MouseUp
-        If RadioButton2.Checked = -1 Then List3.Left = Label4.Left
+        If RadioButton2.Checked = True Then List3.Left = Label4.Left
     End Sub
 
     Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -689,8 +688,8 @@ errorHandler:
     End Sub
 
     Private Sub Text3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Text3.KeyPress
-        ' Enter (carriage return, 0x0D) in Text3 runs the same action as Button1.
-        If e.KeyChar = Char.ConvertFromUtf32(&HD) Then Button1_Click_1()
+        ' Enter in Text3 runs the same action as Button1.
+        If e.KeyChar = vbCr Then Button1_Click_1()
     End Sub
 
     Private Sub Text3_TextChanged(sender As Object, e As EventArgs) Handles Text3.TextChanged
@@ -702,14 +701,14 @@ errorHandler:
 
         Dim s2 As String
         ' The community folder must exist before the search runs.
-        If chk_exists(pthcom, 16) = 0 Then
+        If chk_exists(pthcom, vbDirectory) = False Then
             MsgBox("Please add Community Folder in Settings")
             Exit Sub
         End If
 
         s2 = Application.StartupPath + "\system\iavs"
         ' get_models gets True only when the iavs file is absent.
-        If chk_exists(s2, 0) = 0 Then
+        If chk_exists(s2, 0) = False Then
             get_models(True)
         Else
             get_models(False)

@@ -3,7 +3,7 @@ Partial Public Class Form1
 
     Private Sub CompileListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CompileListToolStripMenuItem.Click
         On Error Resume Next
-        If chk_exists(pthcom, 16) = 0 Or curlog = "" Then
+        If chk_exists(pthcom, vbDirectory) = False Or curlog = "" Then
             MsgBox("Please select earliest log of any day.")
             Exit Sub
         End If
@@ -13,13 +13,13 @@ Partial Public Class Form1
         f = Application.StartupPath & "\system\folders"
         ' append_ adds to this file, so the old list is removed first to keep earlier runs out of
         ' it.
-        If chk_exists(f, 0) = -1 Then My.Computer.FileSystem.DeleteFile(f) : chk_kill(f)
+        If chk_exists(f, 0) = True Then My.Computer.FileSystem.DeleteFile(f) : chk_kill(f)
         Application.DoEvents()
         ' Split puts the text before the first marker in element 0. An upper bound below 1
         ' therefore means the marker never appears.
         If UBound(ary) < 1 Then MsgBox("Log contains no type information", MsgBoxStyle.Information) : Exit Sub
         For i = 1 To UBound(ary)
-            ln = InStr(ary(i), Chr(10))
+            ln = InStr(ary(i), vbLf)
             If ln > 0 Then
                 ' Cutting at ln-2 assumes CRLF endings: it keeps the text before the CR that
                 ' precedes the line feed at position ln.
@@ -48,7 +48,7 @@ Partial Public Class Form1
         ary = Split(curlog, "with title:")
         hon()
         For i = 1 To UBound(ary)
-            ln = InStr(ary(i), Chr(10))
+            ln = InStr(ary(i), vbLf)
             If ln > 0 Then
                 ary(i) = ary(i).Substring(0, ln - 2)
                 ' A title is skipped if it already appears anywhere in com, including inside a
@@ -75,8 +75,7 @@ Partial Public Class Form1
                     s = s & .Items(ind).SubItems(j).Text & " "
                 Next
                 v = MsgBox(s & vbCrLf & vbCrLf & "Copy to memory?", MsgBoxStyle.YesNo)
-                ' 6 is the Yes result of MsgBox.
-                If v = 6 Then My.Computer.Clipboard.SetText(s)
+                If v = vbYes Then My.Computer.Clipboard.SetText(s)
             End With
         End If
     End Sub
@@ -90,7 +89,7 @@ Partial Public Class Form1
                     s = s & .Items(ind).SubItems(j).Text & " "
                 Next
                 v = MsgBox(s & vbCrLf & vbCrLf & "Copy to memory?", MsgBoxStyle.YesNo)
-                If v = 6 Then My.Computer.Clipboard.SetText(s)
+                If v = vbYes Then My.Computer.Clipboard.SetText(s)
             End With
         End If
     End Sub
@@ -206,7 +205,7 @@ Partial Public Class Form1
         ' The page only carries the 5-second refresh when Tim0 is on. So it is rewritten when
         ' missing, when new, or when the timer is off. apmm.js is rewritten on every call so each
         ' reload shows current markers.
-        If chk_exists(f, 0) = 0 Or nwhtml = True Or Tim0.Enabled = False Then
+        If chk_exists(f, 0) = False Or nwhtml = True Or Tim0.Enabled = False Then
             s = get_htmlheader()
             savetext(f, s)
         End If
@@ -289,7 +288,7 @@ l2:     Resume Next
                     ' A match on "ABC," means the airline text starts 4 characters later, after
                     ' the 3-letter code and its comma. It runs up to the next line feed.
                     c = Mid(airlines, j + 4)
-                    j = InStr(c, Chr(10))
+                    j = InStr(c, vbLf)
                     If j > 0 Then c = c.Substring(0, j - 1)
                 Else
                     c = "-"

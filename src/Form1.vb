@@ -162,7 +162,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Form1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = Chr(13) Then Button1_Click_1()
+        If e.KeyChar = vbCr Then Button1_Click_1()
     End Sub
 
     ''' <summary>

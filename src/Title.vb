@@ -38,14 +38,14 @@ Public Class title
         If ksrch < 2 Then
             c = Application.StartupPath & "\system\titles"
             If titles = "" Then
-                If chk_exists(c, 0) = 0 Then
+                If chk_exists(c, 0) = False Then
                     ids = MsgBox("Compile Aircraft List", MsgBoxStyle.Information)
                 Else
                     titles = loadtext(c)
                 End If
             End If
             ' Carriage returns are removed so that splitting on line feeds gives clean lines.
-            titles = Replace(titles, Chr(13), "")
+            titles = Replace(titles, vbCr, "")
             ' Lets the form paint before a possibly long list fill.
             Application.DoEvents()
             If ksrch = 0 Then
@@ -88,7 +88,7 @@ eh:
 
                     It = False
 
-                    If CheckBox1.Checked = 0 AndAlso CheckBox2.Checked = 0 Then
+                    If CheckBox1.Checked = False AndAlso CheckBox2.Checked = False Then
                         ' A field equal to its bare label has no code, so with neither box ticked
                         ' only entries lacking both the airline and the model code are listed.
                         If Trim(a(1)) = "ICAO Airline:" And Trim(a(2)) = "model code:" Then      'BOTH CHECKED
@@ -224,8 +224,7 @@ eh1:
         If ksrch < 2 Then
             t = t & " " & ListView1.Items(item).SubItems(1).Text
             item = MsgBox(t & vbCrLf & vbCrLf & "Copy to memory?", MsgBoxStyle.YesNo)
-            ' 6 is the Yes answer.
-            If item = 6 Then My.Computer.Clipboard.SetText(t)
+            If item = vbYes Then My.Computer.Clipboard.SetText(t)
             Exit Sub
         Else
 
@@ -243,11 +242,11 @@ eh1:
             t = Trim(t)
             path = pthcom & t
 
-            path = Replace(path, Chr(13), "")
-            path = Replace(path, Chr(10), "")
+            path = Replace(path, vbCr, "")
+            path = Replace(path, vbLf, "")
         End If
 
-        If chk_exists(path, 16) = 0 Then
+        If chk_exists(path, vbDirectory) = False Then
             item = MsgBox("Cannot find " & path, MsgBoxStyle.Information)
             Exit Sub
         Else
