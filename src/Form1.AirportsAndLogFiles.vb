@@ -15,7 +15,6 @@ Partial Public Class Form1
         Dim siz As Single
         Dim ifc As Single
         Dim im As Integer
-        Dim rat As Single
         Dim icnt As Integer
         Dim spcar As String
         Dim s3 As String

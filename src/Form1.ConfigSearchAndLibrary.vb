@@ -151,10 +151,8 @@ xx:
         ' The rectangle is drawn through CreateGraphics, so it is not redrawn when the form
         ' repaints.
         objGraphics2 = Me.CreateGraphics
-        Dim objPen2 As System.Drawing.Pen
-        objPen2 = New System.Drawing.Pen(System.Drawing.Color.Gray)
         objGraphics2.DrawRectangle(p2, rx, ry, rw, rh)
-        objGraphics2.Dispose() : p2.Dispose() : objPen2.Dispose()
+        objGraphics2.Dispose() : p2.Dispose()
     End Sub
 
     Sub sort_airports()

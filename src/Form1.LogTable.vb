@@ -551,7 +551,7 @@ ehand:
                         pos = InStr(sbittem(3), " ")
 
                         If pos > 0 Then
-                            sbittem(3) = sbittem(3).Substring(0, CInt(pos - 1))
+                            sbittem(3) = sbittem(3).Substring(0, pos - 1)
                         End If
 
                         pos = InStr(LCase(sbittem(5)), LCase(sbittem(3)))

@@ -3,10 +3,8 @@ Partial Public Class Form1
 
     Public Function get_token() As Boolean
         On Error GoTo errorHandler
-        Dim i As Long, s As Long
-        Dim s1 As String
+        Dim i As Long
         Dim s2 As String
-        Dim ret As Boolean
         s2 = "Please Right Click On exe And run As Administrator."
         ' IsUserAnAdmin returns 0 for a process that is not elevated. The user only sees a message
         ' and get_token still returns True.
@@ -29,7 +27,7 @@ errorHandler:
     End Function
     Public Sub loaddat()
         On Error GoTo errorHandler
-        Dim i As Long, s As Long
+        Dim i As Long
         Dim s2 As String
         Dim s1 As String
 
@@ -115,9 +113,8 @@ errorHandler:
 
     Public Function get_live(s1 As String) As String
         On Error Resume Next
-        Dim s2 As String
-        Dim lat1 As String, lon1 As String
-        Dim lon2 As String, lat2 As String
+        Dim lat1 As String
+        Dim lon2 As String
         Dim ht As String
         Dim lar, lr, lonr As Single
 
@@ -218,12 +215,9 @@ errorHandler:
     End Sub
     Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click, ToolStripMenuItem5.Click, ToolStripMenuItem6.Click, ToolStripMenuItem7.Click, ToolStripMenuItem8.Click
 
-        ' #mri#
         Dim tsm1 As ToolStripMenuItem = TryCast(sender, ToolStripMenuItem)
-        Dim csm As ContextMenuStrip
         Dim s2 As String
         On Error Resume Next
-        csm = TryCast(tsm1.Owner, ContextMenuStrip)
         s2 = tsm1.Name
         ' The last character of the item name gives mri, so these items must keep names ending in
         ' 4 to 8. The range itself comes from the item's Text.
@@ -308,11 +302,9 @@ errorHandler:
     End Function
     Private Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click, ToolStripMenuItem10.Click, ToolStripMenuItem11.Click, ToolStripMenuItem12.Click, ToolStripMenuItem13.Click, ToolStripMenuItem14.Click
         Dim tsm1 As ToolStripMenuItem = TryCast(sender, ToolStripMenuItem)
-        Dim csm As ContextMenuStrip
         Dim s2 As String
         Dim indx As Integer
 
-        csm = TryCast(tsm1.Owner, ContextMenuStrip)
         s2 = tsm1.Name
         ' The last two characters of "ToolStripMenuItem9" are "m9", and Val of that is 0. That is
         ' why 0 maps to 9.
@@ -448,7 +440,7 @@ errorHandler:
         For Each lvi In lv2.Items
             If datt(k) = aa Then
                 For i = 0 To 6
-                    s2 = lvi.SubItems(CInt(i)).Text
+                    s2 = lvi.SubItems(i).Text
                     s1 = s1 & s2 & ","
                 Next
                 s1 = s1 & vbCrLf
@@ -497,7 +489,6 @@ errorHandler:
     End Sub
     Private Sub TypesFoundToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TypesFoundToolStripMenuItem.Click
         On Error GoTo errorHandler
-        Dim pp As String
         Dim pt As String
         Dim iii As Long
 

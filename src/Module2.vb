@@ -45,9 +45,7 @@ Module Module2
             ftrim = str
             Exit Function
         Else
-            Dim s2 As String = ss
-            s2 = Left(s2, Len(s2) - Len(str))
-            ftrim = s2
+            ftrim = Left(ss, Len(ss) - Len(str))
         End If
     End Function
     Function get_default_types() As String

@@ -236,7 +236,7 @@ eh1:
             ' ivao_x-csl\SimObjects\Airplanes.
             ids = InStr(t, "/")
             If ids > 0 Then
-                t = t.Substring(0, CInt(ids - 1))
+                t = t.Substring(0, ids - 1)
                 t = "ivao_x-csl\SimObjects\Airplanes\" & t
             End If
             t = Trim(t)
