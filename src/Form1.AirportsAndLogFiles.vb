@@ -50,8 +50,8 @@ Partial Public Class Form1
                 If lonmin > f(1) Then lonmin = f(1)
                 If lonmax < f(1) Then lonmax = f(1)
             Next
-            ' When gdec is set the stored entry is switched to comma decimals in place; save7
-            ' turns them back to periods.
+            ' When gdec is set the stored entry is switched to comma decimals in place;
+            ' save_airports turns them back to periods.
             If gdec = True Then
                 ListBox2.Items(ListBox1.SelectedIndex) = Replace(ListBox2.Items(ListBox1.SelectedIndex), ".", ",")
             End If
@@ -150,7 +150,7 @@ vvv:    Next
 hhh:
         Resume Next
     End Sub
-    Sub load7()
+    Sub load_airports()
         'load the loc file
         On Error Resume Next
         Dim fn As String = Application.StartupPath & "\system\airplst"
@@ -181,7 +181,7 @@ hhh:
         a = a & "L.control.scale().addTo(map);"
         get_jsheader = a
     End Function
-    Sub save7()
+    Sub save_airports()
         ' save the airport list
         On Error Resume Next
         Dim i As Long
@@ -205,7 +205,7 @@ hhh:
         savedat()
         If srt = True Then
             Dim i As Integer = MsgBox("Save sorted Airports?", MsgBoxStyle.YesNo)
-            If i = vbYes Then save7()
+            If i = vbYes Then save_airports()
         End If
 
     End Sub

@@ -55,7 +55,7 @@ Partial Class Form1
         Me.ToolStripMenuItem22 = New System.Windows.Forms.ToolStripMenuItem()
         Me.TypesFoundToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem16 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ShowAirportLListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ShowAirportListToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SortAirportsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem17 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ShowTitlesLocationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -415,16 +415,16 @@ Partial Class Form1
         '
         'ToolStripMenuItem16
         '
-        Me.ToolStripMenuItem16.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ShowAirportLListToolStripMenuItem, Me.SortAirportsToolStripMenuItem})
+        Me.ToolStripMenuItem16.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ShowAirportListToolStripMenuItem, Me.SortAirportsToolStripMenuItem})
         Me.ToolStripMenuItem16.Name = "ToolStripMenuItem16"
         Me.ToolStripMenuItem16.Size = New System.Drawing.Size(76, 26)
         Me.ToolStripMenuItem16.Text = "Airports"
         '
-        'ShowAirportLListToolStripMenuItem
+        'ShowAirportListToolStripMenuItem
         '
-        Me.ShowAirportLListToolStripMenuItem.Name = "ShowAirportLListToolStripMenuItem"
-        Me.ShowAirportLListToolStripMenuItem.Size = New System.Drawing.Size(176, 26)
-        Me.ShowAirportLListToolStripMenuItem.Text = "Edit Airports"
+        Me.ShowAirportListToolStripMenuItem.Name = "ShowAirportListToolStripMenuItem"
+        Me.ShowAirportListToolStripMenuItem.Size = New System.Drawing.Size(176, 26)
+        Me.ShowAirportListToolStripMenuItem.Text = "Edit Airports"
         '
         'SortAirportsToolStripMenuItem
         '
@@ -821,7 +821,7 @@ Partial Class Form1
     Friend WithEvents NonMatchingToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ComboBox1 As ComboBox
     Friend WithEvents ToolStripMenuItem16 As ToolStripMenuItem
-    Friend WithEvents ShowAirportLListToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ShowAirportListToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents SortAirportsToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents TypesFoundToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem17 As ToolStripMenuItem

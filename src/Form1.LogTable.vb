@@ -9,7 +9,7 @@ Partial Public Class Form1
         ' Any statement that raises is skipped and parsing carries on, so a malformed block keeps
         ' whatever values earlier lines or blocks left behind.
         On Error GoTo ehand
-        Dim useefault As Integer
+        Dim usedefault As Integer
         Application.DoEvents()
         List10.Items.Clear()
         ListBox3.Items.Clear()
@@ -141,7 +141,7 @@ Partial Public Class Form1
                             If b > 0 Then
 
                                 If InStr(ns, "airline: ,") > 0 Then
-                                    useefault = 1
+                                    usedefault = 1
 
                                 End If
                                 ' Without an ICAO code, a header naming Airbus, Boeing or Embraer
@@ -151,13 +151,13 @@ Partial Public Class Form1
                                     'with airline:'` and ICAO Code: A321
                                     If InStr(ns, "Airbus") > 0 Or InStr(ns, "Boeing") > 0 Or InStr(ns, "Embraer") > 0 Then
 
-                                        useefault = 2
+                                        usedefault = 2
 
                                     End If
 
 
-                                    If useefault = 1 Then
-                                        useefault = 0
+                                    If usedefault = 1 Then
+                                        usedefault = 0
 
                                     End If
                                 End If
@@ -173,7 +173,7 @@ Partial Public Class Form1
                             End If
 
                             If InStr(LCase(lina(d)), "failed to model") > 0 Then
-                                useefault = 1
+                                usedefault = 1
                                 pref = pref + 1
 
                             End If
@@ -199,7 +199,7 @@ Partial Public Class Form1
 
                                     matched = Replace(matched, "airline:", ",")
 
-                                    If useefault = 1 Then
+                                    If usedefault = 1 Then
                                         splitt = Split(matched, ",")
                                         ' A single-word fourth field is marked " ~ " instead of a
                                         ' default and shows blue-violet in scrol.
@@ -207,21 +207,21 @@ Partial Public Class Form1
                                             splitt(3) = Trim(splitt(3))
                                             If InStr(splitt(3), " ") = 0 Then
                                                 matched = matched + " ~ "
-                                                useefault = 0
+                                                usedefault = 0
 
                                             End If
 
                                         End If
-                                        If useefault = 1 Then
+                                        If usedefault = 1 Then
                                             matched = matched + " (Default Model)"
-                                            useefault = 0
+                                            usedefault = 0
 
                                         End If
 
                                     End If
-                                    If useefault = 2 Then '[INFO    : TERA - at] [15:51:10:974] Model matching model for: '2 ADMIRAL FISHBASE' with airline:'737-700' and ICAO Code:  and 'laminar/c172/exterior/c172_cylinder left.obj'
+                                    If usedefault = 2 Then '[INFO    : TERA - at] [15:51:10:974] Model matching model for: '2 ADMIRAL FISHBASE' with airline:'737-700' and ICAO Code:  and 'laminar/c172/exterior/c172_cylinder left.obj'
                                         matched = matched + " (NO ICAO)"
-                                        useefault = 0
+                                        usedefault = 0
 
                                     End If
 
@@ -234,7 +234,7 @@ Partial Public Class Form1
                                     If b > 0 Then
                                         '[INFO    : TERA - at] [17:21:11:708] Spawn Swiss obj: 14777474 Spawn with:TML-ESC lat:47.411493 lon:8.556760 geo ang:0.0 dspnd
                                         '[INFO    : TERA - at] [17:48:42:306] Spawn Emirates obj: 14814622 Spawn with:GEC227 lat:25.282793 lon:55.364201 geo ang:90.0 dspnd:1
-                                        useefault = 0
+                                        usedefault = 0
                                         ' msps keeps the text from 17 characters after the first
                                         ' "Spawn" up to " lat:".
                                         msps = Mid(lina(d), b + 17)
@@ -519,21 +519,21 @@ ehand:
         For a = 0 To UBound(c)
 
             If c(a) <> "" Then
-                Dim sbittem As String()
+                Dim fields As String()
 
-                sbittem = Split(c(a), ",")
-                If UBound(sbittem) > 4 Then
-                    If UBound(sbittem) > 5 Then
+                fields = Split(c(a), ",")
+                If UBound(fields) > 4 Then
+                    If UBound(fields) > 5 Then
 
                     End If
                 End If
 
-                lv2.Items.Add(sbittem(0))
+                lv2.Items.Add(fields(0))
                 ' Items(a) matches the new row only while no blank line comes before it.
-                lv2.Items(a).SubItems.Add(sbittem(1))
-                lv2.Items(a).SubItems.Add(sbittem(2))
-                lv2.Items(a).SubItems.Add(sbittem(3))
-                lv2.Items(a).SubItems.Add(sbittem(4))
+                lv2.Items(a).SubItems.Add(fields(1))
+                lv2.Items(a).SubItems.Add(fields(2))
+                lv2.Items(a).SubItems.Add(fields(3))
+                lv2.Items(a).SubItems.Add(fields(4))
 
                 For aac = 1 To 4
                     lv2.Items(a).SubItems(aac).ForeColor = Color.Black
@@ -543,20 +543,20 @@ ehand:
                 ' For a default row, if the spawned plane contains the airline's first word,
                 ' ignoring case, the default marker is dropped. Example: airline "Swiss
                 ' International" with "Swiss A320 (Default Model)".
-                If UBound(sbittem) > 4 Then
-                    If InStr(sbittem(5), "(Default") > 0 Then
+                If UBound(fields) > 4 Then
+                    If InStr(fields(5), "(Default") > 0 Then
 
-                        sbittem(3) = Trim(sbittem(3))
+                        fields(3) = Trim(fields(3))
 
-                        pos = InStr(sbittem(3), " ")
+                        pos = InStr(fields(3), " ")
 
                         If pos > 0 Then
-                            sbittem(3) = sbittem(3).Substring(0, pos - 1)
+                            fields(3) = fields(3).Substring(0, pos - 1)
                         End If
 
-                        pos = InStr(LCase(sbittem(5)), LCase(sbittem(3)))
+                        pos = InStr(LCase(fields(5)), LCase(fields(3)))
                         If pos > 0 Then
-                            sbittem(5) = Replace(sbittem(5), "(Default Model)", "")
+                            fields(5) = Replace(fields(5), "(Default Model)", "")
                         End If
 
 
@@ -565,10 +565,10 @@ ehand:
                     ' Without this, the per-subitem colour and font below are ignored.
                     lv2.Items(a).UseItemStyleForSubItems = False
 
-                    lv2.Items(a).SubItems.Add(sbittem(5))
+                    lv2.Items(a).SubItems.Add(fields(5))
                     lv2.Items(a).SubItems(5).ForeColor = Color.FromArgb(53, 60, 114)
                     lv2.Items(a).SubItems(5).Font = New Font(lv2.Font, FontStyle.Bold)
-                    If InStr(sbittem(5), "(Default") > 0 Or Trim(sbittem(5)) = "Boeing 737" Or Trim(sbittem(5)) = "Airbus A320" Then
+                    If InStr(fields(5), "(Default") > 0 Or Trim(fields(5)) = "Boeing 737" Or Trim(fields(5)) = "Airbus A320" Then
 
                         lv2.Items(a).ForeColor = Color.Red
                         ' datt is indexed by b, the count of non-empty lines: 1 means red, 2 means
@@ -577,7 +577,7 @@ ehand:
 
                     Else
 
-                        If InStr(sbittem(5), "ICAO") > 0 Or InStr(sbittem(5), "~") > 0 Then
+                        If InStr(fields(5), "ICAO") > 0 Or InStr(fields(5), "~") > 0 Then
 
                             lv2.Items(a).ForeColor = Color.BlueViolet
                             datt(b) = 2
@@ -586,15 +586,15 @@ ehand:
 
                     End If
                     ' The seventh field, eng, fills the Call Sign column.
-                    lv2.Items(a).SubItems.Add(sbittem(6))
+                    lv2.Items(a).SubItems.Add(fields(6))
 
                 End If
 
                 ' Rows built by gtlist4 have seven fields, so this adds a column only for longer
                 ' sdat rows.
-                If UBound(sbittem) > 6 Then
+                If UBound(fields) > 6 Then
 
-                    lv2.Items(a).SubItems.Add(sbittem(7))
+                    lv2.Items(a).SubItems.Add(fields(7))
 
                 End If
 

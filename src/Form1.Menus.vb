@@ -540,7 +540,7 @@ errorHandler:
         matched(0)
     End Sub
 
-    Private Sub ShowAirportLListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowAirportLListToolStripMenuItem.Click
+    Private Sub ShowAirportListToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowAirportListToolStripMenuItem.Click
         On Error Resume Next
         Dim pt As String
         Dim iii As Long

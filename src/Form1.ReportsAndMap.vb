@@ -255,7 +255,7 @@ l2:     Resume Next
         Next
         Return s
     End Function
-    Sub strp(s1 As String) ' strip lines from simconnect egg file.
+    Sub strp(s1 As String) ' strips the aircraft lines from the live feed reply.
         Dim i, j As Long
         Dim w2() As String
         ListBox3.Items.Clear()

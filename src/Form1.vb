@@ -106,7 +106,7 @@ Partial Public Class Form1
         iata = loadtext(Application.StartupPath & "\system\iata")
         curvers = My.Application.Info.Version.ToString()
         gdec = (Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = ",")
-        load7()
+        load_airports()
         f_refresh()
         set_mode()
     End Sub
@@ -218,7 +218,7 @@ Partial Public Class Form1
         Edit.TextBox60.Text = ""
         Edit.TextBox61.Text = ""
         Edit.ShowDialog()
-        If kedit Then save7() : kedit = False
+        If kedit Then save_airports() : kedit = False
     End Sub
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
@@ -226,7 +226,7 @@ Partial Public Class Form1
         If i = -1 Then Exit Sub
         ListBox1.Items.RemoveAt(i)
         ListBox2.Items.RemoveAt(i)
-        save7()
+        save_airports()
     End Sub
 
 End Class

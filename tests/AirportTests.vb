@@ -21,7 +21,7 @@ Public Class AirportTests
                 Main.RadioButton2.Checked = True
                 Main.ListBox1.Items.Clear()
                 Main.ListBox2.Items.Clear()
-                Main.load7()
+                Main.load_airports()
             End Sub)
     End Sub
 
@@ -46,7 +46,7 @@ Public Class AirportTests
             Assert.Equal({"London Heathrow", "Zurich", "Amsterdam Schiphol", "Geneva Cointrin"}, Names())
             Assert.Equal("46.2381/6.1090", Main.ListBox2.Items(3))
             Dim n = Opened(0).Length
-            Run(Sub() Main.ShowAirportLListToolStripMenuItem.PerformClick())
+            Run(Sub() Main.ShowAirportListToolStripMenuItem.PerformClick())
             Assert.Equal("NOTEPAD.EXE " & Folder & "\system\airplst", Opened(n + 1).Last())
         Finally
             IO.File.WriteAllText(file, saved)

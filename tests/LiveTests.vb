@@ -7,7 +7,7 @@ Public Class LiveTests
         Run(Sub()
                 Main.RadioButton2.Checked = True
                 Main.osm.Checked = False
-                Main.load7()
+                Main.load_airports()
             End Sub)
         Run(Sub() range.PerformClick())
         Run(Sub() height.PerformClick())
@@ -82,7 +82,7 @@ Public Class LiveTests
             Run(Sub()
                     gdec = False
                     Main.osm.Checked = False
-                    Main.load7()
+                    Main.load_airports()
                 End Sub)
         End Try
     End Sub

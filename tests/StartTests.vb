@@ -14,7 +14,7 @@ Public Class StartTests
         Dim f = Main
         Assert.StartsWith("BAW,British Airways", airlines)
         Assert.Equal("(London Heathrow-Paris Charles de Gaulle)", f.get_iata(True, "LHR,CDG"))
-        Run(Sub() f.load7())
+        Run(Sub() f.load_airports())
         Assert.Equal({"London Heathrow", "Zurich", "Amsterdam Schiphol"}, f.ListBox1.Items.Cast(Of String))
         Assert.Equal({"51.4700/-0.4543", "47.4582/8.5555", "52.3105/4.7683"}, f.ListBox2.Items.Cast(Of String))
     End Sub
